@@ -4,8 +4,17 @@
 Public Class FenetreTests
     Implements IDisposable
 
+    ''' <summary>The program's window, with a way to raise a drop as the window system does.</summary>
+    Private Class frmDepot
+        Inherits frmPrincipal
+
+        Public Sub Depose(ByVal lFichiers() As String)
+            OnDragDrop(New DragEventArgs(New DataObject(DataFormats.FileDrop, lFichiers), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        End Sub
+    End Class
+
     Private ReadOnly mDossier As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
-    Private ReadOnly mFenetre As New frmPrincipal
+    Private ReadOnly mFenetre As New frmDepot
 
     Public Sub New()
         IO.Directory.CreateDirectory(mDossier)
@@ -29,6 +38,33 @@ Public Class FenetreTests
         Return strChemin
     End Function
 
+    ''' <summary>The widths of the pages of a written PDF, which tell which source pages it holds.</summary>
+    Private Shared Function Largeurs(ByVal strChemin As String) As Integer()
+        Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(strChemin, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+            Return pdf.Pages.Cast(Of PdfSharp.Pdf.PdfPage).Select(Function(p) CInt(p.Width.Point)).ToArray()
+        End Using
+    End Function
+
+    Private Function Page(ByVal intNr As Integer) As TreeNode
+        Return mFenetre.twPages.Nodes(0).Nodes(intNr - 1)
+    End Function
+
+    Private Sub InsereSeparateur(ByVal intNr As Integer, ByVal strNom As String)
+        mFenetre.twPages.SelectedNode = Page(intNr)
+        mFenetre.tbNomFichierSortie.Text = strNom
+        mFenetre.btnInsertionSeparateur.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub DemarrageDesactiveLesActions()
+        Assert.False(mFenetre.btnDecoupe.Enabled)
+        Assert.False(mFenetre.btnInsertionSeparateur.Enabled)
+        Assert.False(mFenetre.btnRAZ.Enabled)
+        Assert.False(mFenetre.btnSuppressionSeparateur.Enabled)
+        Assert.False(mFenetre.btnSeparationPages.Enabled)
+        Assert.Equal(Environment.GetFolderPath(Environment.SpecialFolder.Personal), mFenetre.lblDossierDestination.Text)
+    End Sub
+
     <Fact>
     Public Sub ChoixSourceListeLesPages()
         mFenetre.lblNomFichier.Text = EcritPDF("rapport.pdf", 3)
@@ -36,6 +72,114 @@ Public Class FenetreTests
         Dim ndRacine As TreeNode = mFenetre.twPages.Nodes(0)
         Assert.Equal("rapport.pdf", ndRacine.Text)
         Assert.Equal({"Page 1", "Page 2", "Page 3"}, ndRacine.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        Assert.Equal("rapport_", mFenetre.tbNomFichierSortie.Text)
+        Assert.True(mFenetre.btnInsertionSeparateur.Enabled)
+        Assert.True(mFenetre.btnSeparationPages.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub DepotChargeLePremierPDF()
+        Dim strPDF As String = EcritPDF("depose.pdf", 2)
+        mFenetre.Depose({IO.Path.Combine(mDossier, "notes.txt"), strPDF, EcritPDF("autre.pdf", 1)})
+        Assert.Equal(strPDF, mFenetre.lblNomFichier.Text)
+        Assert.Equal("depose.pdf", mFenetre.twPages.Nodes(0).Text)
+
+        mFenetre.Depose({IO.Path.Combine(mDossier, "notes.txt")})
+        Assert.Equal(strPDF, mFenetre.lblNomFichier.Text)
+    End Sub
+
+    <Fact>
+    Public Sub SelectionPageAfficheCettePage()
+        mFenetre.lblNomFichier.Text = EcritPDF("doc.pdf", 4)
+        mFenetre.twPages.SelectedNode = Page(3)
+
+        Dim strApercu As String = Environment.ExpandEnvironmentVariables("%temp%") & "\temp.pdf"
+        Assert.Equal({103}, Largeurs(strApercu))
+        Assert.Equal(strApercu, mFenetre.visuPagePDF.Text)
+        Assert.Equal("Page 3", mFenetre.tsslEnCours.Text)
+        Assert.Equal({Color.Black, Color.Black, Color.Crimson, Color.Black}, Page(1).Parent.Nodes.Cast(Of TreeNode).Select(Function(n) n.ForeColor))
+    End Sub
+
+    <Fact>
+    Public Sub InsertionSeparateurSousLaPage()
+        mFenetre.lblNomFichier.Text = EcritPDF("doc.pdf", 3)
+        InsereSeparateur(2, "partie")
+        Assert.Equal("partie", Page(2).Nodes(0).Text)
+        Assert.True(mFenetre.btnDecoupe.Enabled)
+        Assert.True(mFenetre.btnRAZ.Enabled)
+        Assert.True(mFenetre.btnSuppressionSeparateur.Enabled)
+
+        mFenetre.twPages.SelectedNode = mFenetre.twPages.Nodes(0)
+        mFenetre.btnInsertionSeparateur.PerformClick()
+        Assert.Equal(3, mFenetre.twPages.Nodes(0).Nodes.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SuppressionSeparateurSeulement()
+        mFenetre.lblNomFichier.Text = EcritPDF("doc.pdf", 2)
+        InsereSeparateur(1, "partie")
+        mFenetre.btnSuppressionSeparateur.PerformClick()
+        Assert.Equal(2, mFenetre.twPages.Nodes(0).Nodes.Count)
+        Assert.Equal(1, Page(1).Nodes.Count)
+
+        mFenetre.twPages.SelectedNode = Page(1).Nodes(0)
+        mFenetre.btnSuppressionSeparateur.PerformClick()
+        Assert.Equal(0, Page(1).Nodes.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SeparationDesPagesGardeLesSeparateurs()
+        mFenetre.lblNomFichier.Text = EcritPDF("doc.pdf", 3)
+        InsereSeparateur(2, "garde")
+        mFenetre.tbNomFichierSortie.Text = "doc_"
+        mFenetre.btnSeparationPages.PerformClick()
+        Assert.Equal({"doc_p_1", "garde", "doc_p_3"}, Page(1).Parent.Nodes.Cast(Of TreeNode).Select(Function(n) n.Nodes.Cast(Of TreeNode).Single().Text))
+    End Sub
+
+    <Fact>
+    Public Sub RAZRetireLesSeparateurs()
+        mFenetre.lblNomFichier.Text = EcritPDF("doc.pdf", 2)
+        InsereSeparateur(1, "partie")
+        mFenetre.btnRAZ.PerformClick()
+        Assert.Equal(2, mFenetre.twPages.GetNodeCount(True) - 1)
+        Assert.False(mFenetre.btnRAZ.Enabled)
+        Assert.False(mFenetre.btnDecoupe.Enabled)
+        Assert.False(mFenetre.btnSuppressionSeparateur.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub DecoupeEcritUnePartieParSeparateur()
+        Dim strSortie As String = IO.Directory.CreateDirectory(IO.Path.Combine(mDossier, "sortie")).FullName
+        IO.File.WriteAllText(IO.Path.Combine(strSortie, "a.pdf"), "existant")
+        IO.File.WriteAllText(IO.Path.Combine(strSortie, "a(1).pdf"), "existant")
+        mFenetre.lblNomFichier.Text = EcritPDF("doc.pdf", 5)
+        mFenetre.lblDossierDestination.Text = strSortie
+        InsereSeparateur(2, "a")
+        InsereSeparateur(4, "b")
+
+        mFenetre.btnDecoupe.PerformClick()
+
+        Assert.Equal({101, 102}, Largeurs(IO.Path.Combine(strSortie, "a(2).pdf")))
+        Assert.Equal({103, 104}, Largeurs(IO.Path.Combine(strSortie, "b.pdf")))
+        Assert.Equal("existant", IO.File.ReadAllText(IO.Path.Combine(strSortie, "a.pdf")))
+        Assert.Equal(4, IO.Directory.GetFiles(strSortie).Length)
+        Assert.Equal("traitement terminé", mFenetre.tsslEnCours.Text)
+    End Sub
+
+    <Fact>
+    Public Sub RenommageSeparateurNommeLaPartie()
+        mFenetre.lblNomFichier.Text = EcritPDF("doc.pdf", 2)
+        mFenetre.lblDossierDestination.Text = mDossier
+        InsereSeparateur(1, "partie")
+        Dim ndSeparateur As TreeNode = Page(1).Nodes(0)
+        mFenetre.twPages.SelectedNode = ndSeparateur
+        Assert.True(ndSeparateur.IsEditing)
+
+        mFenetre.twPages.Controls.OfType(Of TextBox).Single().Text = "partie 2"
+        ndSeparateur.EndEdit(False)
+        Assert.Equal("partie 2", ndSeparateur.Text)
+        mFenetre.btnDecoupe.PerformClick()
+        Assert.True(IO.File.Exists(IO.Path.Combine(mDossier, "partie 2.pdf")))
     End Sub
 
 End Class
