@@ -97,7 +97,7 @@ Public Class FenetreTests
         Assert.Equal({103}, Largeurs(strApercu))
         Assert.Equal(strApercu, mFenetre.visuPagePDF.Text)
         Assert.Equal("Page 3", mFenetre.tsslEnCours.Text)
-        Assert.Equal({Color.Black, Color.Black, Color.Crimson, Color.Black}, Page(1).Parent.Nodes.Cast(Of TreeNode).Select(Function(n) n.ForeColor))
+        Assert.Equal({Color.Black, Color.Black, Color.Crimson, Color.Black}, mFenetre.twPages.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.ForeColor))
     End Sub
 
     <Fact>
@@ -133,7 +133,7 @@ Public Class FenetreTests
         InsereSeparateur(2, "garde")
         mFenetre.tbNomFichierSortie.Text = "doc_"
         mFenetre.btnSeparationPages.PerformClick()
-        Assert.Equal({"doc_p_1", "garde", "doc_p_3"}, Page(1).Parent.Nodes.Cast(Of TreeNode).Select(Function(n) n.Nodes.Cast(Of TreeNode).Single().Text))
+        Assert.Equal({"doc_p_1", "garde", "doc_p_3"}, mFenetre.twPages.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Nodes.Cast(Of TreeNode).Single().Text))
     End Sub
 
     <Fact>
@@ -141,7 +141,7 @@ Public Class FenetreTests
         mFenetre.lblNomFichier.Text = EcritPDF("doc.pdf", 2)
         InsereSeparateur(1, "partie")
         mFenetre.btnRAZ.PerformClick()
-        Assert.Equal(2, mFenetre.twPages.GetNodeCount(True) - 1)
+        Assert.Equal(3, mFenetre.twPages.GetNodeCount(True))
         Assert.False(mFenetre.btnRAZ.Enabled)
         Assert.False(mFenetre.btnDecoupe.Enabled)
         Assert.False(mFenetre.btnSuppressionSeparateur.Enabled)
