@@ -72,7 +72,7 @@ Public Class frmPrincipal
     End Sub
 
     Private Sub btnFichierSource_Click(sender As Object, e As EventArgs) Handles btnFichierSource.Click
-        ofdFichierSource.ShowDialog()
+        If (ofdFichierSource.ShowDialog() <> DialogResult.OK) Then Exit Sub
         ''changement de fichier ?
         If (Len(ofdFichierSource.FileName) > 0) Then
             lblNomFichier.Text = ofdFichierSource.FileName
@@ -189,6 +189,8 @@ Public Class frmPrincipal
 
     Private Sub lblNomFichier_TextChanged(sender As Object, e As EventArgs) Handles lblNomFichier.TextChanged
         ChargePDF(lblNomFichier.Text, twPages, tspbDecoupe)
+        ' A new file has no split points yet, so there is nothing to split until one is inserted.
+        btnDecoupe.Enabled = False
         ''activation des boutons de découpe
         btnInsertionSeparateur.Enabled = True
         tspbDecoupe.Value = tspbDecoupe.Minimum

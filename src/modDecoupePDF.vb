@@ -17,7 +17,7 @@ Module modDecoupePDF
         Dim ndNoeudPrincipal As TreeNode
 
         ' Failures are only traced: if opening fails, pdfDoc stays an empty new document and the
-        ' tree keeps its old nodes.
+        ' tree is emptied to match it.
         Try
             ' --- Ouverture du fichier PDF ---
             pdfDoc = New PdfSharp.Pdf.PdfDocument
@@ -45,6 +45,7 @@ Module modDecoupePDF
 
         Catch ex As Exception
             Trace.WriteLine("Erreur ChargePDF : " & ex.Message)
+            twAffichage.Nodes.Clear()
         End Try
 
 
@@ -109,11 +110,15 @@ Module modDecoupePDF
             pdfNouveauDoc.AddPage(pdfDoc.Pages(intPageTraitement))
             intPageTraitement = intPageTraitement + 1
 
-            ' A page node with a child ends a part, and the child's text names the file. Pages
-            ' after the last marked node are disposed unsaved.
-            If Not ndNoeudLu.FirstNode Is Nothing Then
+            ' A page node with a child ends a part, and the child's text names the file. The last
+            ' page ends the last part, named after the source file when it has no child.
+            If Not ndNoeudLu.FirstNode Is Nothing OrElse ndNoeudLu.NextNode Is Nothing Then
 
-                strNomSortie = strDossierDestination & "\" & ndNoeudLu.FirstNode.Text
+                If Not ndNoeudLu.FirstNode Is Nothing Then
+                    strNomSortie = strDossierDestination & "\" & ndNoeudLu.FirstNode.Text
+                Else
+                    strNomSortie = strDossierDestination & "\" & IO.Path.GetFileNameWithoutExtension(strNomFichier)
+                End If
                 strSortie = strNomSortie & ".pdf"
                 intRevision = 0
 

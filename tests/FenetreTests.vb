@@ -75,6 +75,11 @@ Public Class FenetreTests
         Assert.Equal("rapport_", mFenetre.tbNomFichierSortie.Text)
         Assert.True(mFenetre.btnInsertionSeparateur.Enabled)
         Assert.True(mFenetre.btnSeparationPages.Enabled)
+
+        InsereSeparateur(1, "partie")
+        mFenetre.lblNomFichier.Text = IO.Path.Combine(mDossier, "absent.pdf")
+        Assert.Equal(0, mFenetre.twPages.Nodes.Count)
+        Assert.False(mFenetre.btnDecoupe.Enabled)
     End Sub
 
     <Fact>
@@ -86,6 +91,17 @@ Public Class FenetreTests
 
         mFenetre.Depose({IO.Path.Combine(mDossier, "notes.txt")})
         Assert.Equal(strPDF, mFenetre.lblNomFichier.Text)
+
+        mFenetre.ofdFichierSource.FileName = EcritPDF("choisi.pdf", 1)
+        InsereSeparateur(1, "partie")
+        ' The file dialog is closed unanswered, as its Cancel button does.
+        Dim tmAnnule As New Timer With {.Interval = 200}
+        AddHandler tmAnnule.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot mFenetre).ToList().ForEach(Sub(f) f.Close())
+        tmAnnule.Start()
+        mFenetre.btnFichierSource.PerformClick()
+        tmAnnule.Dispose()
+        Assert.Equal(strPDF, mFenetre.lblNomFichier.Text)
+        Assert.Equal("partie", Page(1).Nodes(0).Text)
     End Sub
 
     <Fact>
@@ -161,8 +177,9 @@ Public Class FenetreTests
 
         Assert.Equal({101, 102}, Largeurs(IO.Path.Combine(strSortie, "a(2).pdf")))
         Assert.Equal({103, 104}, Largeurs(IO.Path.Combine(strSortie, "b.pdf")))
+        Assert.Equal({105}, Largeurs(IO.Path.Combine(strSortie, "doc.pdf")))
         Assert.Equal("existant", IO.File.ReadAllText(IO.Path.Combine(strSortie, "a.pdf")))
-        Assert.Equal(4, IO.Directory.GetFiles(strSortie).Length)
+        Assert.Equal(5, IO.Directory.GetFiles(strSortie).Length)
         Assert.Equal("traitement terminé", mFenetre.tsslEnCours.Text)
     End Sub
 
