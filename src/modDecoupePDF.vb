@@ -72,7 +72,7 @@ Module modDecoupePDF
         Dim intPageDepart As Integer
         Dim intPageTraitement As Integer
         Dim ndCollections As TreeNodeCollection
-        Dim intTemp As Integer
+        Dim intAvancement As Integer
         Dim intRevision As Integer
 
         ' --- Initialisation de la collection de noeuds a traiter ---
@@ -99,12 +99,12 @@ Module modDecoupePDF
 
         tsslInfos.Text = "Démarrage de la découpe"
 
-        intTemp = 1
+        intAvancement = 1
 
         ' Each node consumes exactly one page, so node order must match page order.
         For Each ndNoeudLu In ndCollections
 
-            tspbProgression.Value = intTemp
+            tspbProgression.Value = intAvancement
 
             ' --- Ajout de la page ---
             pdfNouveauDoc.AddPage(pdfDoc.Pages(intPageTraitement))
@@ -142,7 +142,7 @@ Module modDecoupePDF
 
             End If
 
-            intTemp = intTemp + 1
+            intAvancement = intAvancement + 1
 
         Next
 
